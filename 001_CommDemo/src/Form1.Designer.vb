@@ -161,6 +161,7 @@ Partial Class Form1
         Me.chkAppendCR.Size = New System.Drawing.Size(120, 16)
         Me.chkAppendCR.Text = "Append <CR>"
         'Form1
+        Me.ClientSize = New System.Drawing.Size(616, 376)
         Me.Controls.Add(Me.chkAppendCR)
         Me.Controls.Add(Me.Label8)
         Me.Controls.Add(Me.txtSendCheckSum)
