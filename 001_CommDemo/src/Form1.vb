@@ -106,9 +106,8 @@ Public Class Form1
         ' The reply text is shown only when the code is 0, but the code and checksum are shown
         ' either way.
         If (Convert.ToInt16(ReceiveCode) = 0) Then
-            ' Exactly the first 20 buffer bytes are decoded, so shorter replies show trailing zero
-            ' characters and longer ones are cut off.
-            txtReceive.Text = System.Text.Encoding.ASCII.GetString(data, 0, 20)
+            ' Receive_Cmd ends the reply with a 0 byte.
+            txtReceive.Text = System.Text.Encoding.ASCII.GetString(data, 0, Array.IndexOf(data, CByte(0)))
         End If
         txtRecieveCode.Text = Convert.ToString(ReceiveCode)
         txtCheckSum.Text = Convert.ToString(checksum)
