@@ -29,9 +29,9 @@ Public Class Form1
     Public databit As Byte = 8
     Public parity As Byte
     Public stopbit As Byte
-    Public timeout As UInt16 = Convert.ToUInt16(500)
-    Public checksum As UInt16 = Convert.ToUInt16(0)
-    Public WaitTime As UInt16 = Convert.ToUInt16(2000)
+    Public timeout As UInt16 = 500
+    Public checksum As UInt16 = 0
+    Public WaitTime As UInt16 = 2000
     Public ReturnMessage As String
     Public ReturnMessage1 As String
 
@@ -105,7 +105,7 @@ Public Class Form1
         ReceiveCode = Dcon.UART.Receive_Cmd(port, data, timeout, checksum, WaitTime)
         ' The reply text is shown only when the code is 0, but the code and checksum are shown
         ' either way.
-        If (Convert.ToInt16(ReceiveCode) = 0) Then
+        If (ReceiveCode = 0) Then
             ' Receive_Cmd ends the reply with a 0 byte.
             txtReceive.Text = System.Text.Encoding.ASCII.GetString(data, 0, Array.IndexOf(data, CByte(0)))
         End If
