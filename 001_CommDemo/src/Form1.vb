@@ -66,7 +66,6 @@ Public Class Form1
         Dim SendCode As UInt16
         Dim strCmd As String
         Dim ByteArr(100) As Byte
-        Dim tmp(100) As Byte
 
         strCmd = txtSend.Text
         If chkAppendCR.Checked Then
@@ -84,15 +83,9 @@ Public Class Form1
         ' Declaring with bound Length gives Length+1 bytes, so the last byte stays 0. For example,
         ' "AB" plus CR becomes 65, 66, 13, 0.
         Dim tmp(strNew.Length) As Byte
-        Dim b As Byte
-        Dim c As Char
-        Dim s As String
         For i As Integer = 0 To strNew.Length - 1
-            s = strNew.Substring(i, 1)
-            c = Convert.ToChar(s)
             ' Characters above code 255 make Convert.ToByte throw OverflowException.
-            b = Convert.ToByte(c)
-            tmp(i) = b
+            tmp(i) = Convert.ToByte(strNew.Chars(i))
         Next
         Return tmp
     End Function
