@@ -82,12 +82,12 @@ Public Class Form1
 
         ' Declaring with bound Length gives Length+1 bytes, so the last byte stays 0. For example,
         ' "AB" plus CR becomes 65, 66, 13, 0.
-        Dim tmp(strNew.Length) As Byte
+        Dim bytes(strNew.Length) As Byte
         For i As Integer = 0 To strNew.Length - 1
             ' Characters above code 255 make Convert.ToByte throw OverflowException.
-            tmp(i) = Convert.ToByte(strNew.Chars(i))
+            bytes(i) = Convert.ToByte(strNew.Chars(i))
         Next
-        Return tmp
+        Return bytes
     End Function
 
 
